@@ -1,0 +1,12 @@
+#!/usr/bin/env bash
+# Builds WIFIBC, the device stand-in and the tests, then runs the tests under Mono and Xvfb inside a
+# network namespace that holds only loopback, so that nothing leaves this machine. Needs root.
+set -e
+cd "$(dirname "$0")"
+dotnet build tests/WIFIBC.Tests.vbproj -nologo -v q
+packages=$(dotnet nuget locals global-packages -l | sed 's/^global-packages: //')
+ip netns add wifibc 2>/dev/null || true
+ip netns exec wifibc ip link set lo up
+cd tests/bin/Debug/net48
+MONO_IOMAP=all ip netns exec wifibc xvfb-run -a mono "$packages/xunit.runner.console/2.9.3/tools/net48/xunit.console.exe" \
+  WIFIBC.Tests.dll -parallel none -noshadow
