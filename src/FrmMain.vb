@@ -79,7 +79,7 @@ Public Class FrmMain
         ' Binding to the chosen adapter's IPv4 address, with port 0 letting the system pick the
         ' port, makes the broadcast leave through that adapter.
         Client = New UdpClient(New System.Net.IPEndPoint(IPAddress.Parse(ip), 0))
-        Endpoint = New IPEndPoint(IPAddress.Parse("255.255.255.255"), 8866)
+        Endpoint = New IPEndPoint(IPAddress.Parse(My.Settings.BroadcastIP), 8866)
         UdpSendCode(str)
         IsGetOK = True
         th = New Threading.Thread(AddressOf GetPcs)
@@ -347,7 +347,7 @@ Public Class FrmMain
             Exit Sub
         End If
         Client = New UdpClient(New System.Net.IPEndPoint(IPAddress.Parse(TSCBIP.Text), 0))
-        Endpoint = New IPEndPoint(IPAddress.Parse("255.255.255.255"), 8866)
+        Endpoint = New IPEndPoint(IPAddress.Parse(My.Settings.BroadcastIP), 8866)
         ' Commands are broadcast as "wifiset,<MAC>,<code>", and the MAC picks the target device.
         ' The handlers use 01 restart, 02 mode switch, 04 Wi-Fi reset and 05 factory reset.
         Dim str As String = "wifiset," & SelMac & ",01"
@@ -358,7 +358,7 @@ Public Class FrmMain
     Private Sub SetChangeMode_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles SetChangeMode.Click
         If MsgBox("已经重启该设备？", vbOKCancel, "提示") = MsgBoxResult.Cancel Then Exit Sub
         Client = New UdpClient(New System.Net.IPEndPoint(IPAddress.Parse(TSCBIP.Text), 0))
-        Endpoint = New IPEndPoint(IPAddress.Parse("255.255.255.255"), 8866)
+        Endpoint = New IPEndPoint(IPAddress.Parse(My.Settings.BroadcastIP), 8866)
         ' This uses the MAC text of the selected row rather than SelMac.
         Dim str As String = "wifiset," & LVList.SelectedItems(0).SubItems(0).Text & ",02"
         UdpSendCode(str)
@@ -384,7 +384,7 @@ Public Class FrmMain
         If LVList.Items.Count = 0 Then Exit Sub
         If LVList.SelectedItems Is Nothing Then Exit Sub
         Client = New UdpClient(New System.Net.IPEndPoint(IPAddress.Parse(TSCBIP.Text), 0))
-        Endpoint = New IPEndPoint(IPAddress.Parse("255.255.255.255"), 8866)
+        Endpoint = New IPEndPoint(IPAddress.Parse(My.Settings.BroadcastIP), 8866)
         Dim str As String = "wifiset," & SelMac & ",04"
         UdpSendCode(str)
         ' After a one-second pause, the restart code 01 follows the reset code.
@@ -399,7 +399,7 @@ Public Class FrmMain
         If LVList.Items.Count = 0 Then Exit Sub
         If LVList.SelectedItems Is Nothing Then Exit Sub
         Client = New UdpClient(New System.Net.IPEndPoint(IPAddress.Parse(TSCBIP.Text), 0))
-        Endpoint = New IPEndPoint(IPAddress.Parse("255.255.255.255"), 8866)
+        Endpoint = New IPEndPoint(IPAddress.Parse(My.Settings.BroadcastIP), 8866)
         Dim str As String = "wifiset," & SelMac & ",05"
         UdpSendCode(str)
         ' As with the Wi-Fi reset, the factory reset is followed one second later by the restart
