@@ -5,6 +5,17 @@ Module ClsPub
     Public WorkMode() As String = {"串口服务器", "Http上报", "Mqtt上报", "HJ212上报", "TCP上报"}
     Public MyClient As ClsConSer
 
+    ''' <summary>
+    ''' Opens a file or an address with the system's handler. Mono's shell execute finds xdg-open but
+    ''' does not start it, so there xdg-open is started by name.
+    ''' </summary>
+    Sub OpenWithSystem(ByVal target As String)
+        If Environment.OSVersion.Platform = PlatformID.Unix Then
+            System.Diagnostics.Process.Start("xdg-open", """" & target & """")
+        Else
+            System.Diagnostics.Process.Start(target)
+        End If
+    End Sub
     Function CheckServerIp(ByVal ip As String, ByVal port As String) As Boolean
         If MyClient IsNot Nothing Then
             MyClient.Close()

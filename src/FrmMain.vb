@@ -23,7 +23,7 @@ Public Class FrmMain
 
 
     Private Sub LinkLabHome_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles LinkLabHome.Click
-        System.Diagnostics.Process.Start("http://www.devicemaker.example/")
+        OpenWithSystem("http://www.devicemaker.example/")
     End Sub
 
     Private Sub GetAllMyIP()
@@ -256,7 +256,7 @@ Public Class FrmMain
         If IO.File.Exists(txtfile) Then IO.File.Delete(txtfile)
         WriteText(txtfile, 2, ListViewtoString(LVList))
         Threading.Thread.Sleep(1000)
-        System.Diagnostics.Process.Start(txtfile)
+        OpenWithSystem(txtfile)
     End Sub
 
     Public Function WriteText(ByVal path As String, ByVal opi As Integer, ByVal msg As String) As Boolean

@@ -1,3 +1,4 @@
+Imports System.IO
 Imports System.Reflection
 Imports System.Threading
 Imports System.Threading.Tasks
@@ -10,7 +11,18 @@ Public Module Ui
     Private Host As Control
     Private UiThread As Thread
 
+    ''' <summary>What the program opened with the system's handler, one line a call.</summary>
+    Public ReadOnly Opened As String = Path.Combine(Path.GetTempPath(), "wifibc-opened.txt")
+
     Private Sub Start()
+        ' Mono opens files and addresses with xdg-open from PATH: a recording one goes first.
+        Dim dir As String = Path.Combine(Path.GetTempPath(), "wifibc-handler")
+        Directory.CreateDirectory(dir)
+        File.WriteAllText(Path.Combine(dir, "xdg-open"), "#!/bin/sh" & vbLf & "echo ""$1"" >> '" & Opened & "'" & vbLf)
+        Process.Start("chmod", "+x " & Path.Combine(dir, "xdg-open")).WaitForExit()
+        Environment.SetEnvironmentVariable("PATH", dir & ":" & Environment.GetEnvironmentVariable("PATH"))
+        ' The search and the device commands go to this machine (BroadcastIP in WIFIBC.exe.config).
+        WIFI_BC.My.MySettings.Default("BroadcastIP") = "127.0.0.1"
         Dim ready As New ManualResetEvent(False)
         UiThread = New Thread(Sub()
                                  Host = New Control()

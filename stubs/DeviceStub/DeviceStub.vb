@@ -169,9 +169,7 @@ Public Class DeviceStub
         For Each ip As String In addresses
             Devices.Add(New Device(ip))
         Next
-        Udp = New UdpClient()
-        Udp.Client.SetSocketOption(SocketOptionLevel.Socket, SocketOptionName.ReuseAddress, True)
-        Udp.Client.Bind(New IPEndPoint(IPAddress.Loopback, 8866))
+        Udp = New UdpClient(New IPEndPoint(IPAddress.Loopback, 8866))
         Dim th As New Thread(AddressOf Receive)
         th.IsBackground = True
         th.Start()
