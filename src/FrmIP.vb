@@ -134,9 +134,11 @@ Public Class FrmIP
 
             Dim mode As String = ClsPub.GetIniInfo("IsHttp", ParaStr)
             ' This assignment raises CBMode_SelectedIndexChanged, which fills the panel fields
-            ' from ParaStr, so ParaStr must already hold the new block. A non-numeric value or one
+            ' from ParaStr, so ParaStr must already hold the new block; clearing the index first
+            ' makes it raise the event for the mode already shown too. A non-numeric value or one
             ' outside the combo's items throws here and lands in the Catch, which disables every
             ' save button.
+            CBMode.SelectedIndex = -1
             CBMode.SelectedIndex = mode
 
             BntIP.Enabled = True

@@ -17,6 +17,12 @@ Public MustInherit Class ProgramTest
     End Sub
 
     Public Sub Dispose() Implements IDisposable.Dispose
+        ' A failed test may leave a dialog or a message box open: close them for the next test.
+        Ui.Run(Sub()
+                   For Each f As Form In Application.OpenForms.Cast(Of Form).Where(Function(x) x IsNot Main).ToArray()
+                       f.Close()
+                   Next
+               End Sub)
         Stub.Stop()
     End Sub
 

@@ -46,7 +46,7 @@ Public Class Device
         Return ""
     End Function
 
-    Private Sub SetValue(ByVal key As String, ByVal text As String)
+    Public Sub SetValue(ByVal key As String, ByVal text As String)
         Dim lines() As String = Block.Split({vbCrLf}, StringSplitOptions.None)
         For i As Integer = 0 To lines.Length - 1
             If lines(i).StartsWith(key & "=") Then lines(i) = key & "=" & text
