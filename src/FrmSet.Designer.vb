@@ -26,6 +26,8 @@ Partial Class FrmSet
         Me.BntWriteReg = New System.Windows.Forms.Button
         Me.TxtIP = New System.Windows.Forms.TextBox
         Me.Label1 = New System.Windows.Forms.Label
+        Me.BntRestart = New System.Windows.Forms.Button
+        Me.BntSetAP = New System.Windows.Forms.Button
         Me.SuspendLayout()
         '
         'TxtContent
@@ -91,11 +93,31 @@ Partial Class FrmSet
         Me.Label1.TabIndex = 16
         Me.Label1.Text = "IP地址："
         '
+        'BntRestart
+        '
+        Me.BntRestart.Location = New System.Drawing.Point(14, 509)
+        Me.BntRestart.Name = "BntRestart"
+        Me.BntRestart.Size = New System.Drawing.Size(96, 34)
+        Me.BntRestart.TabIndex = 17
+        Me.BntRestart.Text = "重 启"
+        Me.BntRestart.UseVisualStyleBackColor = True
+        '
+        'BntSetAP
+        '
+        Me.BntSetAP.Location = New System.Drawing.Point(116, 509)
+        Me.BntSetAP.Name = "BntSetAP"
+        Me.BntSetAP.Size = New System.Drawing.Size(96, 34)
+        Me.BntSetAP.TabIndex = 18
+        Me.BntSetAP.Text = "配置AP"
+        Me.BntSetAP.UseVisualStyleBackColor = True
+        '
         'FrmSet
         '
         Me.AutoScaleDimensions = New System.Drawing.SizeF(6.0!, 12.0!)
         Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.Font
         Me.ClientSize = New System.Drawing.Size(516, 555)
+        Me.Controls.Add(Me.BntSetAP)
+        Me.Controls.Add(Me.BntRestart)
         Me.Controls.Add(Me.Label1)
         Me.Controls.Add(Me.TxtIP)
         Me.Controls.Add(Me.BntWriteReg)
@@ -119,4 +141,6 @@ Partial Class FrmSet
     Friend WithEvents BntWriteReg As System.Windows.Forms.Button
     Friend WithEvents TxtIP As System.Windows.Forms.TextBox
     Friend WithEvents Label1 As System.Windows.Forms.Label
+    Friend WithEvents BntRestart As System.Windows.Forms.Button
+    Friend WithEvents BntSetAP As System.Windows.Forms.Button
 End Class

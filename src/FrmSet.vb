@@ -78,7 +78,7 @@ Public Class FrmSet
         End If
     End Sub
 
-    Private Sub BntRestart_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub BntRestart_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles BntRestart.Click
         If CheckServerIp(Me.TxtIP.Text, 502) Then
             MyClient.SendDataShort("dtuset=restart")
 
@@ -86,5 +86,10 @@ Public Class FrmSet
             MsgBox("连接失败，请重试！", MsgBoxStyle.Critical + MsgBoxStyle.OkOnly, "失败")
             Exit Sub
         End If
+    End Sub
+
+    Private Sub BntSetAP_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles BntSetAP.Click
+        FrmSetAP.ShowInTaskbar = False
+        FrmSetAP.ShowDialog()
     End Sub
 End Class

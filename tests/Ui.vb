@@ -97,10 +97,13 @@ Public Module Ui
     ''' <summary>Closes the program's windows and ends its thread, before the test domain unloads.</summary>
     Public Sub [Stop]()
         If Host Is Nothing Then Exit Sub
+        ' Disposed here, the default forms are not left to finalizers that fail as the domain unloads.
         Run(Sub()
-                For Each f As Form In Application.OpenForms.Cast(Of Form).ToArray()
-                    f.Close()
-                Next
+                App.Forms.FrmSetAP = Nothing
+                App.Forms.FrmSet = Nothing
+                App.Forms.FrmPwd = Nothing
+                App.Forms.FrmIP = Nothing
+                App.Forms.FrmMain = Nothing
                 Application.ExitThread()
             End Sub)
         UiThread.Join()
