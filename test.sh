@@ -10,4 +10,6 @@ ip netns exec wifibc ip link set lo up
 cd tests/bin/Debug/net48
 # The runner sits beside the program, so that Application.StartupPath is the program's folder.
 cp "$packages/xunit.runner.console/2.9.3/tools/net48/"* .
-MONO_IOMAP=all ip netns exec wifibc xvfb-run -a mono xunit.console.exe WIFIBC.Tests.dll -parallel none -noshadow "$@"
+# A window manager (openbox) carries out the window template's maximize.
+MONO_IOMAP=all ip netns exec wifibc xvfb-run -a -s "-screen 0 1280x1024x24" sh -c \
+  'openbox & sleep 1; exec mono xunit.console.exe WIFIBC.Tests.dll -parallel none -noshadow "$@"' test "$@"
