@@ -11,11 +11,9 @@ Public Class AdvancedTests
         Dim open = Ui.Post(Sub() Main.ToolStripButton1.PerformClick())
         Dim pwd = CType(Ui.WaitFor(Function(f) TypeOf f Is FrmPwd), FrmPwd)
         Ui.Run(Sub() pwd.TxtPwd.Text = password)
-        Dim click = Ui.Post(Sub() pwd.BntConfirm.PerformClick())
-        Dim text = Ui.Answer()
-        Ui.Finish(click)
+        Dim text = Ui.Answered(Sub() pwd.BntConfirm.PerformClick(), 1)
         Ui.Finish(open)
-        Return text
+        Return text(0)
     End Function
 
     ''' <summary>Opens FrmSet from 配置AP and types the device's address over 192.168.4.1.</summary>
@@ -26,14 +24,6 @@ Public Class AdvancedTests
         Assert.Equal("192.168.4.1", Ui.Run(Function() Frm.TxtIP.Text))
         Ui.Run(Sub() Frm.TxtIP.Text = address)
     End Sub
-
-    ''' <summary>Clicks a button, answers its boxes with OK and returns their texts.</summary>
-    Private Function Click(ByVal button As Func(Of Button), ByVal boxes As Integer) As String()
-        Dim posted = Ui.Post(Sub() button().PerformClick())
-        Dim texts = Enumerable.Range(1, boxes).Select(Function(i) Ui.Answer()).ToArray()
-        Ui.Finish(posted)
-        Return texts
-    End Function
 
     Private Sub CloseSet()
         Ui.Run(Sub() Frm.Close())
@@ -67,7 +57,7 @@ Public Class AdvancedTests
         OpenFromAP("127.0.0.2")
         Ui.Run(Sub() Frm.BntReadBase.PerformClick())
         Ui.Run(Sub() Frm.TxtContent.Text = Frm.TxtContent.Text.Replace("IsDHCP=1", "IsDHCP=0"))
-        Assert.Equal({"是否下发修改参数，请确保下发数据正确？", "下发成功！"}, Click(Function() Frm.BntWriteBase, 2))
+        Assert.Equal({"是否下发修改参数，请确保下发数据正确？", "下发成功！"}, Ui.Answered(Sub() Frm.BntWriteBase.PerformClick(), 2))
         Ui.Finish(Dialog)
         Assert.Equal({"0", "127.0.0.7"}, {Device(0).Value("IsDHCP"), Device(0).Address})
     End Sub
@@ -78,7 +68,7 @@ Public Class AdvancedTests
         Ui.Run(Sub() Frm.BntReadReg.PerformClick())
         Assert.Equal(Device(0).Register, Ui.Run(Function() Frm.TxtContent.Text))
         Ui.Run(Sub() Frm.TxtContent.Text = Frm.TxtContent.Text.Replace("length=16", "length=32"))
-        Assert.Equal({"是否下发修改参数，请确保下发数据正确？", "下发成功！"}, Click(Function() Frm.BntWriteReg, 2))
+        Assert.Equal({"是否下发修改参数，请确保下发数据正确？", "下发成功！"}, Ui.Answered(Sub() Frm.BntWriteReg.PerformClick(), 2))
         Assert.Contains("length=32", Device(0).Register)
         CloseSet()
     End Sub
@@ -88,11 +78,11 @@ Public Class AdvancedTests
         OpenFromAP("127.0.0.2")
         For Each content In {"", "[register]" & vbCrLf & "eng=1"}
             Ui.Run(Sub() Frm.TxtContent.Text = content)
-            Assert.Equal({If(content = "", "下发数据不能为空！", "下发数据不正确！")}, Click(Function() Frm.BntWriteBase, 1))
+            Assert.Equal({If(content = "", "下发数据不能为空！", "下发数据不正确！")}, Ui.Answered(Sub() Frm.BntWriteBase.PerformClick(), 1))
         Next
         For Each content In {"", "[Function]" & vbCrLf & "[Upload]"}
             Ui.Run(Sub() Frm.TxtContent.Text = content)
-            Assert.Equal({If(content = "", "下发数据不能为空！", "下发数据不正确！")}, Click(Function() Frm.BntWriteReg, 1))
+            Assert.Equal({If(content = "", "下发数据不能为空！", "下发数据不正确！")}, Ui.Answered(Sub() Frm.BntWriteReg.PerformClick(), 1))
         Next
         Assert.Contains("IsDHCP=1", Device(0).Block)
         CloseSet()
@@ -119,7 +109,7 @@ Public Class AdvancedTests
                        apForm.TxtAPName.Text = pair(0)
                        apForm.TxtAPPwd.Text = pair(1)
                    End Sub)
-            texts.AddRange(Click(Function() apForm.BntSave, 1))
+            texts.AddRange(Ui.Answered(Sub() apForm.BntSave.PerformClick(), 1))
         Next
         Assert.Equal({"AP名称不能为空！", "AP密码不能为空！", "下发成功！"}, texts)
         Assert.Equal({"MyAP", "secret1", "WIFI-0002"}, {Device(1).Value("ApName"), Device(1).Value("ApPwd"), Device(0).Value("ApName")})

@@ -5,9 +5,7 @@ Public Class DeviceCommandTests
     ''' <summary>Clicks a menu item for row 0, answers its boxes with OK and returns their texts.</summary>
     Private Function Command(ByVal item As Func(Of ToolStripMenuItem), ByVal boxes As Integer) As String()
         ClickRow(0)
-        Dim click = Ui.Post(Sub() item().PerformClick())
-        Dim texts = Enumerable.Range(1, boxes).Select(Function(i) Ui.Answer()).ToArray()
-        Ui.Finish(click)
+        Dim texts = Ui.Answered(Sub() item().PerformClick(), boxes)
         Threading.Thread.Sleep(300)
         Return texts
     End Function

@@ -26,9 +26,7 @@ Public Class MainTests
 
     <Fact>
     Public Sub ExportOfAnEmptyListGivesItsErrorBox()
-        Dim click = Ui.Post(Sub() Main.TSChargeExcel.PerformClick())
-        Assert.Equal("设备列表里无数据，无法导出！", Ui.Answer())
-        Ui.Finish(click)
+        Assert.Equal({"设备列表里无数据，无法导出！"}, Ui.Answered(Sub() Main.TSChargeExcel.PerformClick(), 1))
     End Sub
 
     <Fact>

@@ -30,9 +30,7 @@ Public Class ParameterTests
 
     ''' <summary>Clicks a save button, answers its boxes with OK and waits for the window to close.</summary>
     Private Function Save(ByVal button As Func(Of Button), ByVal boxes As Integer) As String()
-        Dim click = Ui.Post(Sub() button().PerformClick())
-        Dim texts = Enumerable.Range(1, boxes).Select(Function(i) Ui.Answer()).ToArray()
-        Ui.Finish(click)
+        Dim texts = Ui.Answered(Sub() button().PerformClick(), boxes)
         Ui.Finish(Dialog)
         Return texts
     End Function
@@ -87,9 +85,7 @@ Public Class ParameterTests
         Dim texts As New List(Of String)
         For Each address In {"", "127.0.0", "127.0.0.9", "127.0.0.2"}
             Ui.Run(Sub() Ip.TxtWIFIP.Text = address)
-            Dim click = Ui.Post(Sub() Ip.BntFlash.PerformClick())
-            texts.Add(Ui.Answer())
-            Ui.Finish(click)
+            texts.AddRange(Ui.Answered(Sub() Ip.BntFlash.PerformClick(), 1))
             Assert.Equal({False, False, False, False, False}, SaveButtons())
         Next
         Assert.Equal({"请输入设备IP！", "设备IP格式不对！", "连接设备失败，请点击【刷新】重试！", "设备参数错误，请点击【刷新】重试！"}, texts)
@@ -187,9 +183,7 @@ Public Class ParameterTests
         Ui.Run(Sub() Ip.CBMode.SelectedIndex = 1)
         For Each bad In {"", "data.example.com/upload"}
             Ui.Run(Sub() Ip.TxtUrl.Text = bad)
-            Dim click = Ui.Post(Sub() Ip.BntHttp.PerformClick())
-            Assert.Equal(If(bad = "", "请输入上报网址！", "上报网址格式不对！"), Ui.Answer())
-            Ui.Finish(click)
+            Assert.Equal({If(bad = "", "请输入上报网址！", "上报网址格式不对！")}, Ui.Answered(Sub() Ip.BntHttp.PerformClick(), 1))
         Next
         Ui.Run(Sub()
                    Ip.TxtUrl.Text = "http://h2.example.com/up"

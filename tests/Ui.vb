@@ -89,6 +89,14 @@ Public Module Ui
                    End Function)
     End Function
 
+    ''' <summary>Runs a click that opens message boxes, answers them with OK and returns their texts.</summary>
+    Public Function Answered(ByVal click As Action, ByVal boxes As Integer) As String()
+        Dim posted As Task = Post(click)
+        Dim texts() As String = Enumerable.Range(1, boxes).Select(Function(i) Answer()).ToArray()
+        Finish(posted)
+        Return texts
+    End Function
+
     ''' <summary>Waits for a posted action to end and passes on its exception.</summary>
     Public Sub Finish(ByVal posted As Task)
         If Not posted.Wait(30000) Then Throw New TimeoutException("the action did not end")
