@@ -1,10 +1,6 @@
 ''' <summary>FrmTemp, FrmMain's window template.</summary>
 <Collection("program")>
 Public Class FrmTempTests
-    Private Shared Sub Raise(ByVal target As Control, ByVal handler As String, ByVal e As EventArgs)
-        GetType(Control).GetMethod(handler, Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(target, {e})
-    End Sub
-
     Private Shared Function Shown() As FrmTemp
         Return Ui.Run(Function()
                           Dim f As New FrmTemp
@@ -16,7 +12,7 @@ Public Class FrmTempTests
     <Fact>
     Public Sub CloseButtonClosesTheWindow()
         Dim f = Shown()
-        Ui.Run(Sub() Raise(f.BntClose, "OnClick", EventArgs.Empty))
+        Ui.Raise(f.BntClose, "OnClick", EventArgs.Empty)
         Assert.True(Ui.Run(Function() f.IsDisposed))
     End Sub
 
@@ -24,7 +20,7 @@ Public Class FrmTempTests
     Public Sub DoubleClickOnTheHeaderMaximizes()
         Dim f = Shown()
         Threading.Thread.Sleep(1000)
-        Ui.Run(Sub() GetType(Control).GetMethod("OnDoubleClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(f.PnlHead, {EventArgs.Empty}))
+        Ui.Raise(f.PnlHead, "OnDoubleClick", EventArgs.Empty)
         Threading.Thread.Sleep(1000)
         Assert.Equal(Ui.Run(Function() Screen.FromControl(f).WorkingArea.Size), Ui.Run(Function() f.Size))
         Ui.Run(Sub() f.Close())
@@ -37,7 +33,7 @@ Public Class FrmTempTests
             Dim seen As New List(Of Image) From {Ui.Run(Function() button.Image)}
             Dim mouse As New MouseEventArgs(MouseButtons.Left, 1, 2, 2, 0)
             For Each handler In {"OnMouseMove", "OnMouseDown", "OnMouseLeave"}
-                Ui.Run(Sub() Raise(button, handler, If(handler = "OnMouseLeave", EventArgs.Empty, mouse)))
+                Ui.Raise(button, handler, If(handler = "OnMouseLeave", EventArgs.Empty, mouse))
                 seen.Add(Ui.Run(Function() button.Image))
             Next
             Assert.Equal(4, seen.Distinct().Count())

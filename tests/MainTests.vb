@@ -44,8 +44,7 @@ Public Class MainTests
     <Fact>
     Public Sub HomeLinkOpensItsAddress()
         IO.File.Delete(Ui.Opened)
-        Ui.Run(Sub() GetType(Control).GetMethod("OnClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).
-                   Invoke(Main.LinkLabHome, {EventArgs.Empty}))
+        Ui.Raise(Main.LinkLabHome, "OnClick", EventArgs.Empty)
         Assert.Equal("http://www.devicemaker.example/", OpenedWith())
     End Sub
 End Class

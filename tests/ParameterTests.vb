@@ -35,6 +35,11 @@ Public Class ParameterTests
         Return texts
     End Function
 
+    Private Sub CloseIp()
+        Ui.Run(Sub() Ip.Close())
+        Ui.Finish(Dialog)
+    End Sub
+
     Private Function SaveButtons() As Boolean()
         Return Ui.Run(Function() {Ip.BntIP.Enabled, Ip.BntCOM.Enabled, Ip.BntHttp.Enabled, Ip.BntMqtt.Enabled, Ip.BntTCP.Enabled})
     End Function
@@ -53,8 +58,7 @@ Public Class ParameterTests
                      Ui.Run(Function() {Ip.PnlMqtt.Visible.ToString(), Ip.TxtMqttSvr.Text, Ip.NumMqttPort.Value.ToString(), Ip.TxtTopic.Text,
                                         Ip.TxtMqttUser.Text, Ip.TxtMqttPwd.Text, Ip.CheckTime2.Checked.ToString(), Ip.NumPeriode2.Value.ToString()}))
         Assert.False(Ui.Run(Function() Ip.TxtWIFIP.Enabled))
-        Ui.Run(Sub() Ip.Close())
-        Ui.Finish(Dialog)
+        CloseIp()
     End Sub
 
     <Fact>
@@ -74,8 +78,7 @@ Public Class ParameterTests
                      Ui.Run(Function() {Ip.PnlTCP.Visible.ToString(), Ip.TxtTcpSvr.Text, Ip.NumTcpPort.Value.ToString(), Ip.NumPeriode4.Value.ToString()}))
         Ui.Run(Sub() Ip.CBMode.SelectedIndex = 3)
         Assert.Equal({True, False}, Ui.Run(Function() {Ip.PnlHJ212.Visible, Ip.PnlTCP.Visible}))
-        Ui.Run(Sub() Ip.Close())
-        Ui.Finish(Dialog)
+        CloseIp()
     End Sub
 
     <Fact>
@@ -89,8 +92,7 @@ Public Class ParameterTests
             Assert.Equal({False, False, False, False, False}, SaveButtons())
         Next
         Assert.Equal({"请输入设备IP！", "设备IP格式不对！", "连接设备失败，请点击【刷新】重试！", "设备参数错误，请点击【刷新】重试！"}, texts)
-        Ui.Run(Sub() Ip.Close())
-        Ui.Finish(Dialog)
+        CloseIp()
     End Sub
 
     <Fact>
@@ -109,8 +111,7 @@ Public Class ParameterTests
                    Ip.CheckToken.Checked = False
                End Sub)
         Assert.Equal({True, True, False}, state())
-        Ui.Run(Sub() Ip.Close())
-        Ui.Finish(Dialog)
+        CloseIp()
     End Sub
 
     <Fact>
@@ -231,8 +232,7 @@ Public Class ParameterTests
     Public Sub FlashModeIsShownOnlyInAdvancedModeAndClearsIsCom()
         OpenDirect("127.0.0.2")
         Assert.False(Ui.Run(Function() Ip.BntUpgrade.Visible))
-        Ui.Run(Sub() Ip.Close())
-        Ui.Finish(Dialog)
+        CloseIp()
         ClsPub.SetMode = 1
         OpenDirect("127.0.0.2")
         Read()

@@ -39,11 +39,8 @@ Public MustInherit Class ProgramTest
 
     ''' <summary>A left click on row i of the list.</summary>
     Protected Sub ClickRow(ByVal i As Integer)
-        Ui.Run(Sub()
-                   Main.LVList.Items(i).Selected = True
-                   GetType(Control).GetMethod("OnMouseClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).
-                       Invoke(Main.LVList, {New MouseEventArgs(MouseButtons.Left, 1, 5, 5, 0)})
-               End Sub)
+        Ui.Run(Sub() Main.LVList.Items(i).Selected = True)
+        Ui.Raise(Main.LVList, "OnMouseClick", New MouseEventArgs(MouseButtons.Left, 1, 5, 5, 0))
     End Sub
 
     ''' <summary>Waits for the system's handler to be called and returns what it opened.</summary>

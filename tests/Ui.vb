@@ -64,6 +64,11 @@ Public Module Ui
         Return done.Task
     End Function
 
+    ''' <summary>Raises a control's event on the program's thread through its protected On... method.</summary>
+    Public Sub Raise(ByVal target As Control, ByVal handler As String, ByVal e As EventArgs)
+        Run(Sub() GetType(Control).GetMethod(handler, BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(target, {e}))
+    End Sub
+
     ''' <summary>Waits for the open form that fits, up to 20 seconds.</summary>
     Public Function WaitFor(ByVal fits As Func(Of Form, Boolean)) As Form
         For i As Integer = 1 To 200
