@@ -11,16 +11,19 @@ Public Class ClsConSerTests
         Dim listener As New TcpListener(IPAddress.Loopback, 0)
         listener.Start()
         Dim th As New Thread(Sub()
-                                 Using client = listener.AcceptTcpClient()
-                                     Dim stream = client.GetStream()
-                                     Dim request(999) As Byte
-                                     stream.Read(request, 0, request.Length)
-                                     For Each chunk In answers
-                                         stream.Write(chunk, 0, chunk.Length)
-                                         Thread.Sleep(100)
-                                     Next
-                                     Thread.Sleep(500)
-                                 End Using
+                                 Try
+                                     Using client = listener.AcceptTcpClient()
+                                         Dim stream = client.GetStream()
+                                         Dim request(999) As Byte
+                                         stream.Read(request, 0, request.Length)
+                                         For Each chunk In answers
+                                             stream.Write(chunk, 0, chunk.Length)
+                                             Thread.Sleep(100)
+                                         Next
+                                         Thread.Sleep(500)
+                                     End Using
+                                 Catch ex As IO.IOException
+                                 End Try
                                  listener.Stop()
                              End Sub)
         th.IsBackground = True

@@ -164,6 +164,7 @@ End Class
 Public Class DeviceStub
     Public ReadOnly Devices As New List(Of Device)
     Private ReadOnly Udp As UdpClient
+    Private Stopped As Boolean
 
     Public Sub New(ByVal ParamArray addresses() As String)
         For Each ip As String In addresses
@@ -178,27 +179,26 @@ Public Class DeviceStub
     Private Sub Receive()
         Dim sender As New IPEndPoint(IPAddress.Any, 0)
         Do
-            Dim text As String
             Try
-                text = Encoding.ASCII.GetString(Udp.Receive(sender))
-            Catch ex As ObjectDisposedException
+                Dim text As String = Encoding.ASCII.GetString(Udp.Receive(sender))
+                Dim f() As String = text.Split(","c)
+                For Each d As Device In Devices
+                    If text = "standwifi" Then
+                        Dim reply() As Byte = Encoding.ASCII.GetBytes(d.SearchReply())
+                        Udp.Send(reply, reply.Length, sender)
+                    ElseIf f.Length = 3 AndAlso f(0) = "wifiset" AndAlso f(1) = d.Mac Then
+                        d.Command(f(2))
+                    End If
+                Next
+            Catch ex As Exception When Stopped
                 Exit Sub
             Catch ex As SocketException
-                Continue Do
             End Try
-            Dim f() As String = text.Split(","c)
-            For Each d As Device In Devices
-                If text = "standwifi" Then
-                    Dim reply() As Byte = Encoding.ASCII.GetBytes(d.SearchReply())
-                    Udp.Send(reply, reply.Length, sender)
-                ElseIf f.Length = 3 AndAlso f(0) = "wifiset" AndAlso f(1) = d.Mac Then
-                    d.Command(f(2))
-                End If
-            Next
         Loop
     End Sub
 
     Public Sub [Stop]()
+        Stopped = True
         Udp.Close()
         For Each d As Device In Devices
             d.Stop()
