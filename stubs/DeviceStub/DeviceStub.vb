@@ -39,19 +39,24 @@ Public Class Device
         Listen()
     End Sub
 
+    ''' <summary>The block's lines, whether the program sent them with CRLF or LF.</summary>
+    Private Function Lines() As String()
+        Return Block.Split({vbCrLf, vbLf}, StringSplitOptions.None)
+    End Function
+
     Public Function Value(ByVal key As String) As String
-        For Each line As String In Block.Split({vbCrLf, vbLf}, StringSplitOptions.None)
+        For Each line As String In Lines()
             If line.StartsWith(key & "=") Then Return line.Substring(key.Length + 1)
         Next
         Return ""
     End Function
 
     Public Sub SetValue(ByVal key As String, ByVal text As String)
-        Dim lines() As String = Block.Split({vbCrLf}, StringSplitOptions.None)
-        For i As Integer = 0 To lines.Length - 1
-            If lines(i).StartsWith(key & "=") Then lines(i) = key & "=" & text
+        Dim all() As String = Lines()
+        For i As Integer = 0 To all.Length - 1
+            If all(i).StartsWith(key & "=") Then all(i) = key & "=" & text
         Next
-        Block = String.Join(vbCrLf, lines)
+        Block = String.Join(vbCrLf, all)
     End Sub
 
     ''' <summary>The answer to "standwifi": MAC,IP,mask,gateway,ID,TYPE,VER,time,mem,ishttp,ismodtcp.</summary>
@@ -115,7 +120,7 @@ Public Class Device
     End Function
 
     Private Sub Listen()
-        If Listener IsNot Nothing Then Listener.Stop()
+        [Stop]()
         Listener = New TcpListener(IPAddress.Parse(Address), 502)
         Listener.Server.SetSocketOption(SocketOptionLevel.Socket, SocketOptionName.ReuseAddress, True)
         Try
