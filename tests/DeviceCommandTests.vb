@@ -24,8 +24,8 @@ Public Class DeviceCommandTests
 
     <Fact>
     Public Sub ChangeModeSwitchesThatDeviceToSettingModeAndSearchesAgain()
-        Device(0).Block = Device(0).Block.Replace("IsHttp=0", "IsHttp=2")
-        Device(1).Block = Device(1).Block.Replace("IsHttp=0", "IsHttp=1")
+        Device(0).SetValue("IsHttp", "2")
+        Device(1).SetValue("IsHttp", "1")
         Search()
         Assert.Equal({"已经重启该设备？"}, Command(Function() Main.SetChangeMode, 1))
         Dim modes = Ui.Run(Function() Main.LVList.Items.Cast(Of ListViewItem).Select(Function(r) r.SubItems(7).Text).ToArray())
@@ -44,8 +44,8 @@ Public Class DeviceCommandTests
 
     <Fact>
     Public Sub FactoryResetRestoresThatDevicesParameters()
-        Device(0).Answer("dtuset=allparameter=" & Device(0).Block.Replace("IsModTcp=0", "IsModTcp=1"))
-        Device(1).Answer("dtuset=allparameter=" & Device(1).Block.Replace("IsModTcp=0", "IsModTcp=1"))
+        Device(0).SetValue("IsModTcp", "1")
+        Device(1).SetValue("IsModTcp", "1")
         Search()
         Assert.Equal({"是否对该设备恢复出厂设置？", "该设备已恢复出厂设置！"}, Command(Function() Main.SetFactory, 2))
         Assert.Equal({"0", "1"}, {Device(0).Value("IsModTcp"), Device(1).Value("IsModTcp")})

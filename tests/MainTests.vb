@@ -3,7 +3,8 @@ Public Class MainTests
 
     <Fact>
     Public Sub SearchListsEachDeviceOnceWithItsFields()
-        Device(1).Block = Device(1).Block.Replace("IsHttp=0", "IsHttp=2").Replace("IsModTcp=0", "IsModTcp=1")
+        Device(1).SetValue("IsHttp", "2")
+        Device(1).SetValue("IsModTcp", "1")
         Dim rows = Search()
         Assert.Equal(2, rows.Length)
         Assert.Equal({"AC:CF:23:00:00:02", "127.0.0.2", "WIFI-232", "10002", "V1.6.3"}, rows(0).Take(5))
@@ -31,7 +32,7 @@ Public Class MainTests
 
     <Fact>
     Public Sub LeftClickEnablesTheMenuByWorkModeAndAdvancedMode()
-        Device(1).Block = Device(1).Block.Replace("IsHttp=0", "IsHttp=1")
+        Device(1).SetValue("IsHttp", "1")
         Search()
         ClickRow(0)
         Assert.Equal({True, False, False}, Ui.Run(Function() New Boolean() {Main.SetPara.Enabled, Main.SetChangeMode.Enabled, Main.SetSuper.Available}))
