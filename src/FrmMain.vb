@@ -324,11 +324,13 @@ Public Class FrmMain
         FrmSet.TxtIP.Text = "192.168.4.1"
         FrmSet.ShowInTaskbar = False
         FrmSet.ShowDialog()
+        FrmSet.Dispose()
     End Sub
 
     Private Sub ToolStripButton1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ToolStripButton1.Click
         FrmPwd.ShowInTaskbar = False
         FrmPwd.ShowDialog()
+        FrmPwd.Dispose()
     End Sub
 
     Private Sub SetPara_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles SetPara.Click
@@ -376,6 +378,7 @@ Public Class FrmMain
         FrmSet.TxtIP.Text = LVList.SelectedItems(0).SubItems(1).Text
         FrmSet.ShowInTaskbar = False
         FrmSet.ShowDialog()
+        FrmSet.Dispose()
 
     End Sub
 

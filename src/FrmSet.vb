@@ -91,5 +91,6 @@ Public Class FrmSet
     Private Sub BntSetAP_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles BntSetAP.Click
         FrmSetAP.ShowInTaskbar = False
         FrmSetAP.ShowDialog()
+        FrmSetAP.Dispose()
     End Sub
 End Class

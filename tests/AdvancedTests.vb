@@ -13,6 +13,7 @@ Public Class AdvancedTests
         Ui.Run(Sub() pwd.TxtPwd.Text = password)
         Dim text = Ui.Answered(Sub() pwd.BntConfirm.PerformClick(), 1)
         Ui.Finish(open)
+        Assert.True(Ui.Run(Function() pwd.IsDisposed))
         Return text(0)
     End Function
 
@@ -60,6 +61,7 @@ Public Class AdvancedTests
         Assert.Equal({"是否下发修改参数，请确保下发数据正确？", "下发成功！"}, Ui.Answered(Sub() Frm.BntWriteBase.PerformClick(), 2))
         Ui.Finish(Dialog)
         Assert.Equal({"0", "127.0.0.7"}, {Device(0).Value("IsDHCP"), Device(0).Address})
+        Assert.True(Ui.Run(Function() Frm.IsDisposed))
     End Sub
 
     <Fact>
@@ -115,6 +117,7 @@ Public Class AdvancedTests
         Assert.Equal({"MyAP", "secret1", "WIFI-0002"}, {Device(1).Value("ApName"), Device(1).Value("ApPwd"), Device(0).Value("ApName")})
         Ui.Run(Sub() apForm.Close())
         Ui.Finish(ap)
+        Assert.True(Ui.Run(Function() apForm.IsDisposed))
         CloseSet()
     End Sub
 End Class
