@@ -26,6 +26,7 @@ Public Class ClsConSer
     Private Sub ConnectHost()
 
         Try
+            If _ClientSocket IsNot Nothing Then _ClientSocket.Close()
             _ClientSocket = New Socket(AddressFamily.InterNetwork, SocketType.Stream, ProtocolType.Tcp)
             Dim serverEndPoint As New IPEndPoint(IPAddress.Parse(_SvrIP), CInt(_SvrPort))
             _ClientSocket.Connect(serverEndPoint)
@@ -128,8 +129,12 @@ Public Class ClsConSer
                     Dim bigrec As New IO.MemoryStream()
                     Dim j As Long = 0
                     For i As Integer = 0 To count - 1
-                        Rcount = .Receive(recbag, recbag.Length, SocketFlags.None)
-                        If Rcount <= 0 Then Throw New IO.InvalidDataException()
+                        Rcount = 0
+                        Do
+                            Dim n As Integer = .Receive(recbag, Rcount, BagSize - Rcount, SocketFlags.None)
+                            If n <= 0 Then Throw New IO.InvalidDataException()
+                            Rcount += n
+                        Loop While Rcount < BagSize
                         bigrec.Write(recbag, 0, BagSize)
                     Next
                     Rcount = .Receive(recbag, recbag.Length, SocketFlags.None)
@@ -209,8 +214,12 @@ Public Class ClsConSer
                         If count < 0 Then Throw New IO.InvalidDataException()
                         Dim bigrec As New IO.MemoryStream()
                         For i As Integer = 0 To count - 1
-                            Rcount = .Receive(recbag, recbag.Length, SocketFlags.None)
-                            If Rcount <= 0 Then Throw New IO.InvalidDataException()
+                            Rcount = 0
+                            Do
+                                Dim n As Integer = .Receive(recbag, Rcount, BagSize - Rcount, SocketFlags.None)
+                                If n <= 0 Then Throw New IO.InvalidDataException()
+                                Rcount += n
+                            Loop While Rcount < BagSize
                             bigrec.Write(recbag, 0, BagSize)
                             recprecent = CShort(Int(i / count * 100))
                         Next
@@ -218,9 +227,9 @@ Public Class ClsConSer
                         bigrec.Write(recbag, 0, Rcount)
                         rec = bigrec.ToArray()
                     End If
-                    Dim fs As New IO.FileStream(path, IO.FileMode.Create, IO.FileAccess.Write)
-                    fs.Write(rec, 0, rec.Length)
-                    fs.Close()
+                    Using fs As New IO.FileStream(path, IO.FileMode.Create, IO.FileAccess.Write)
+                        fs.Write(rec, 0, rec.Length)
+                    End Using
                 End With
                 Return True
             Else
@@ -254,9 +263,9 @@ Public Class ClsConSer
                         recprecent = CShort(Int(j / len * 100))
                     Loop Until j = len
 
-                    Dim fs As New IO.FileStream(path, IO.FileMode.Create, IO.FileAccess.Write)
-                    bigrec.WriteTo(fs)
-                    fs.Close()
+                    Using fs As New IO.FileStream(path, IO.FileMode.Create, IO.FileAccess.Write)
+                        bigrec.WriteTo(fs)
+                    End Using
                 End With
                 Return True
             Else

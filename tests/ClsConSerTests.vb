@@ -35,6 +35,15 @@ Public Class ClsConSerTests
         Return Text.Encoding.ASCII.GetBytes(s)
     End Function
 
+    ''' <summary>The header for three packets, then the packets in halves and the remainder, each written alone.</summary>
+    Private Function InPieces() As Byte()()
+        Dim pieces As New List(Of Byte()) From {BitConverter.GetBytes(3)}
+        For i As Integer = 0 To Data.Length - 1 Step 500
+            pieces.Add(Data.Skip(i).Take(500).ToArray())
+        Next
+        Return pieces.ToArray()
+    End Function
+
     Private Shared Function Client(ByVal port As Integer) As ClsConSer
         Return New ClsConSer("127.0.0.1", port.ToString(), 300)
     End Function
@@ -53,6 +62,7 @@ Public Class ClsConSerTests
     Public Sub SendDataLongJoinsThePacketsAndTheRemainder()
         Dim answer = Client(Peer(BitConverter.GetBytes(3), Data)).SendDataLong("get")
         Assert.Equal(Text.Encoding.ASCII.GetString(Data), answer)
+        Assert.Equal(answer, Client(Peer(InPieces())).SendDataLong("get"))
     End Sub
 
     <Fact>
@@ -65,6 +75,8 @@ Public Class ClsConSerTests
     Public Sub DownLoadFileWritesThePacketsAfterDone()
         Dim file = IO.Path.GetTempFileName()
         Assert.True(Client(Peer(Ascii("done"), BitConverter.GetBytes(3), Data)).DownLoadFile(file, "file"))
+        Assert.Equal(Data, IO.File.ReadAllBytes(file))
+        Assert.True(Client(Peer({Ascii("done")}.Concat(InPieces()).ToArray())).DownLoadFile(file, "file"))
         Assert.Equal(Data, IO.File.ReadAllBytes(file))
     End Sub
 
