@@ -125,10 +125,11 @@ Public Class FrmMain
     ''' <summary>
     ''' Reply layout by comma field: 0 MAC, 1 IP, 2 mask, 3 gateway, 4 ID, 5 TYPE, 6 VER, 7 time, 8
     ''' mem, and optionally 9 ishttp and 10 ismodtcp, which default to 0. A reply with fewer than
-    ''' nine fields throws here, and that exception ends the receive loop in GetPcs.
+    ''' nine fields is skipped.
     ''' </summary>
     Private Sub ReadPcStr(ByVal pcstrs As String)
         Dim Str() As String = Split(pcstrs, ",")
+        If Str.Length < 9 Then Exit Sub
         Dim Drs() As DataRow
         ' Rows are keyed by MAC, so repeat replies from the same device are ignored and the first
         ' one wins. Quotes are doubled to keep the filter expression valid.
@@ -251,10 +252,17 @@ Public Class FrmMain
             Exit Sub
         End If
         ' The export is tab-separated text given an .xls name and opened with whatever program is
-        ' associated with that extension. An older file is deleted first.
+        ' associated with that extension. An older file is deleted first; a file that cannot be
+        ' written gives the error box.
         Dim txtfile As String = Application.StartupPath & "\serverlist.xls"
-        If IO.File.Exists(txtfile) Then IO.File.Delete(txtfile)
-        WriteText(txtfile, 2, ListViewtoString(LVList))
+        Try
+            If IO.File.Exists(txtfile) Then IO.File.Delete(txtfile)
+        Catch ex As Exception
+        End Try
+        If WriteText(txtfile, 2, ListViewtoString(LVList)) = False Then
+            MsgBox("遇到错误，请重试！", vbCritical, "错误")
+            Exit Sub
+        End If
         Threading.Thread.Sleep(1000)
         OpenWithSystem(txtfile)
     End Sub
@@ -262,7 +270,6 @@ Public Class FrmMain
     Public Function WriteText(ByVal path As String, ByVal opi As Integer, ByVal msg As String) As Boolean
         Try
             Dim FileMode As FileMode
-            Dim Fs As FileStream
             Dim Sw As StreamWriter
 
             ' 1 appends; every other value creates or overwrites the file.
@@ -275,13 +282,13 @@ Public Class FrmMain
                     FileMode = FileMode.Create
             End Select
 
-            Fs = New FileStream(path, FileMode)
-            ' Writes in the system ANSI code page, the same encoding the local spreadsheet program
-            ' reads by default.
-            Sw = New StreamWriter(Fs, System.Text.Encoding.Default)
-            Sw.WriteLine(msg)
-            Sw.Close()
-            Fs.Close()
+            Using Fs As New FileStream(path, FileMode)
+                ' Writes in the system ANSI code page, the same encoding the local spreadsheet program
+                ' reads by default.
+                Sw = New StreamWriter(Fs, System.Text.Encoding.Default)
+                Sw.WriteLine(msg)
+                Sw.Close()
+            End Using
             Return True
         Catch ex As Exception
             Return False
@@ -334,6 +341,7 @@ Public Class FrmMain
     End Sub
 
     Private Sub SetPara_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles SetPara.Click
+        If LVList.SelectedItems.Count = 0 Then Exit Sub
         FrmIP.Text = LVList.SelectedItems(0).SubItems(0).Text
         FrmIP.TxtWIFIP.Text = LVList.SelectedItems(0).SubItems(1).Text
         FrmIP.TxtWIFIP.Enabled = False
@@ -354,11 +362,13 @@ Public Class FrmMain
         ' The handlers use 01 restart, 02 mode switch, 04 Wi-Fi reset and 05 factory reset.
         Dim str As String = "wifiset," & SelMac & ",01"
         UdpSendCode(str)
+        Client.Close()
         MsgBox("已经重启WIFI！", vbInformation, "提示")
     End Sub
 
     Private Sub SetChangeMode_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles SetChangeMode.Click
         If MsgBox("已经重启该设备？", vbOKCancel, "提示") = MsgBoxResult.Cancel Then Exit Sub
+        If LVList.SelectedItems.Count = 0 Then Exit Sub
         Client = New UdpClient(New System.Net.IPEndPoint(IPAddress.Parse(TSCBIP.Text), 0))
         Endpoint = New IPEndPoint(IPAddress.Parse(My.Settings.BroadcastIP), 8866)
         ' This uses the MAC text of the selected row rather than SelMac.
@@ -372,7 +382,7 @@ Public Class FrmMain
 
     Private Sub SetSuper_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles SetSuper.Click
         If LVList.Items.Count = 0 Then Exit Sub
-        If LVList.SelectedItems Is Nothing Then
+        If LVList.SelectedItems.Count = 0 Then
             Exit Sub
         End If
         FrmSet.TxtIP.Text = LVList.SelectedItems(0).SubItems(1).Text
@@ -394,6 +404,7 @@ Public Class FrmMain
         System.Threading.Thread.Sleep(1000)
         str = "wifiset," & SelMac & ",01"
         UdpSendCode(str)
+        Client.Close()
         MsgBox("重置该设备WIFI！", vbInformation, "提示")
     End Sub
 
@@ -410,6 +421,7 @@ Public Class FrmMain
         System.Threading.Thread.Sleep(1000)
         str = "wifiset," & SelMac & ",01"
         UdpSendCode(str)
+        Client.Close()
         MsgBox("该设备已恢复出厂设置！", vbInformation, "提示")
     End Sub
 

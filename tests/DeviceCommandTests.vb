@@ -30,6 +30,9 @@ Public Class DeviceCommandTests
         Assert.Equal({"已经重启该设备？"}, Command(Function() Main.SetChangeMode, 1))
         Dim modes = Ui.Run(Function() Main.LVList.Items.Cast(Of ListViewItem).Select(Function(r) r.SubItems(7).Text).ToArray())
         Assert.Equal({"串口服务器", "Http上报"}, modes)
+        ' With the list's selection cleared, the menu item sends nothing and the program goes on.
+        Ui.Run(Sub() Main.LVList.SelectedItems.Clear())
+        Assert.Equal({"已经重启该设备？"}, Ui.Answered(Sub() Main.SetChangeMode.PerformClick(), 1))
     End Sub
 
     <Fact>

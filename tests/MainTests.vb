@@ -40,6 +40,13 @@ Public Class MainTests
         ClickRow(1)
         Assert.Equal({False, True, True}, Ui.Run(Function() New Boolean() {Main.SetPara.Enabled, Main.SetChangeMode.Enabled, Main.SetSuper.Available}))
         Assert.Equal({"AC:CF:23:00:00:03", "127.0.0.3"}, {ClsPub.SelMac, ClsPub.SelIP})
+        ' Once the selection is cleared, 参数设置 and 高级设置 open nothing.
+        ClickRow(0)
+        Ui.Run(Sub()
+                   Main.LVList.SelectedItems.Clear()
+                   Main.SetPara.PerformClick()
+                   Main.SetSuper.PerformClick()
+               End Sub)
     End Sub
 
     <Fact>
