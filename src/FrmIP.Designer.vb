@@ -432,7 +432,7 @@ Partial Class FrmIP
         'NumMqttPort
         '
         Me.NumMqttPort.Location = New System.Drawing.Point(113, 59)
-        Me.NumMqttPort.Maximum = New Decimal(New Integer() {65536, 0, 0, 0})
+        Me.NumMqttPort.Maximum = New Decimal(New Integer() {65535, 0, 0, 0})
         Me.NumMqttPort.Minimum = New Decimal(New Integer() {1, 0, 0, 0})
         Me.NumMqttPort.Name = "NumMqttPort"
         Me.NumMqttPort.Size = New System.Drawing.Size(79, 21)
@@ -585,7 +585,7 @@ Partial Class FrmIP
         'NumTcpPort
         '
         Me.NumTcpPort.Location = New System.Drawing.Point(113, 59)
-        Me.NumTcpPort.Maximum = New Decimal(New Integer() {65536, 0, 0, 0})
+        Me.NumTcpPort.Maximum = New Decimal(New Integer() {65535, 0, 0, 0})
         Me.NumTcpPort.Minimum = New Decimal(New Integer() {1, 0, 0, 0})
         Me.NumTcpPort.Name = "NumTcpPort"
         Me.NumTcpPort.Size = New System.Drawing.Size(79, 21)

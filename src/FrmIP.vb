@@ -8,13 +8,13 @@ Public Class FrmIP
     Private IPModeStr() As String = {"静态IP", "DHCP"}
     Private ParaStr As String '要修改的所有参数放在这
 
-    Private realip As String = "((2(5[0-5]|[0-4]\d))|[0-1]?\d{1,2})(\.((2(5[0-5]|[0-4]\d))|[0-1]?\d{1,2})){3}"
+    Private realip As String = "^((2(5[0-5]|[0-4]\d))|[0-1]?\d{1,2})(\.((2(5[0-5]|[0-4]\d))|[0-1]?\d{1,2})){3}$"
     ''' <summary>
     ''' Requires at least one dot, a total length of 3 to 255, and labels of 1 to 63 letters, digits
     ''' or hyphens that do not start with a hyphen.
     ''' </summary>
     Private realdomain As String = "^(?=^.{3,255}$)[a-zA-Z0-9][-a-zA-Z0-9]{0,62}(\.[a-zA-Z0-9][-a-zA-Z0-9]{0,62})+$"
-    Private realurl As String = "^(ht|f)tp(s?)\:\/\/[0-9a-zA-Z]([-.\w]*[0-9a-zA-Z])*(:(0-9)*)*(\/?)([a-zA-Z0-9\-\.\?\,\'\/\\\+&%\$#_]*)?$"
+    Private realurl As String = "^(ht|f)tp(s?)\:\/\/[0-9a-zA-Z]([-.\w]*[0-9a-zA-Z])*(:[0-9]*)*(\/?)([a-zA-Z0-9\-\.\?\,\'\/\\\+&%\$#_]*)?$"
     Private Cnt As Integer = 1 '用于定时查询参数，仅首次打开启动
     Private StartTimer As Timer '自动获取参数定时器
     Public IsDiect As Boolean = True '表示不是通过电脑直连方式进入，默认是通过tcp进入
@@ -311,6 +311,10 @@ Public Class FrmIP
             ' makes the device apply it.
             Dim Tmp As String = "dtuset=allparameter=" & ParaStr
             Dim Rtn As String = ClsPub.MyClient.SendDataShort(Tmp)
+            If Rtn = "" Then
+                MsgBox("连接失败，请重试！", MsgBoxStyle.Critical, "失败")
+                Exit Sub
+            End If
 
             MsgBox("下发成功！将关闭本窗口！")
             Rtn = ClsPub.MyClient.SendDataShort("dtuset=restart")
@@ -343,6 +347,10 @@ Public Class FrmIP
         If ClsPub.CheckServerIp(TxtWIFIP.Text, 502) Then
             Dim Tmp As String = "dtuset=allparameter=" & ParaStr
             Dim Rtn As String = ClsPub.MyClient.SendDataShort(Tmp)
+            If Rtn = "" Then
+                MsgBox("连接失败，请重试！", MsgBoxStyle.Critical, "失败")
+                Exit Sub
+            End If
 
             MsgBox("下发成功！将关闭本窗口！")
             Rtn = ClsPub.MyClient.SendDataShort("dtuset=restart")
@@ -378,7 +386,7 @@ Public Class FrmIP
         If Not ParaStr = "" Then
             ParaStr = ClsPub.WriteInfo(ParaStr, "IsHttp", CBMode.SelectedIndex)
 
-            If InStr(TxtUrl.Text, "http://") = 0 Then
+            If InStr(TxtUrl.Text, "://") = 0 Then
                 ParaStr = ClsPub.WriteInfo(ParaStr, "HttpUrl", "http://" & TxtUrl.Text)
             Else
                 ParaStr = ClsPub.WriteInfo(ParaStr, "HttpUrl", TxtUrl.Text)
@@ -399,6 +407,10 @@ Public Class FrmIP
         If ClsPub.CheckServerIp(TxtWIFIP.Text, 502) Then
             Dim Tmp As String = "dtuset=allparameter=" & ParaStr
             Dim Rtn As String = ClsPub.MyClient.SendDataShort(Tmp)
+            If Rtn = "" Then
+                MsgBox("连接失败，请重试！", MsgBoxStyle.Critical, "失败")
+                Exit Sub
+            End If
 
             MsgBox("下发成功！将关闭本窗口，进入Http上报模式！")
             Rtn = ClsPub.MyClient.SendDataShort("dtuset=restart")
@@ -449,6 +461,10 @@ Public Class FrmIP
         If ClsPub.CheckServerIp(TxtWIFIP.Text, 502) Then
             Dim Tmp As String = "dtuset=allparameter=" & ParaStr
             Dim Rtn As String = ClsPub.MyClient.SendDataShort(Tmp)
+            If Rtn = "" Then
+                MsgBox("连接失败，请重试！", MsgBoxStyle.Critical, "失败")
+                Exit Sub
+            End If
 
             MsgBox("下发成功！将关闭本窗口，进入MQTT上报模式！")
             Rtn = ClsPub.MyClient.SendDataShort("dtuset=restart")
@@ -494,6 +510,10 @@ Public Class FrmIP
         If ClsPub.CheckServerIp(TxtWIFIP.Text, 502) Then
             Dim Tmp As String = "dtuset=allparameter=" & ParaStr
             Dim Rtn As String = ClsPub.MyClient.SendDataShort(Tmp)
+            If Rtn = "" Then
+                MsgBox("连接失败，请重试！", MsgBoxStyle.Critical, "失败")
+                Exit Sub
+            End If
 
             MsgBox("下发成功！将关闭本窗口，进入TCP上报模式！")
             Rtn = ClsPub.MyClient.SendDataShort("dtuset=restart")
@@ -515,6 +535,10 @@ Public Class FrmIP
         If ClsPub.CheckServerIp(TxtWIFIP.Text, 502) Then
             Dim Tmp As String = "dtuset=allparameter=" & ParaStr
             Dim Rtn As String = ClsPub.MyClient.SendDataShort(Tmp)
+            If Rtn = "" Then
+                MsgBox("连接失败，请重试！", MsgBoxStyle.Critical, "失败")
+                Exit Sub
+            End If
 
             MsgBox("下发成功！进入刷机模式！")
             Rtn = ClsPub.MyClient.SendDataShort("dtuset=restart")

@@ -35,6 +35,10 @@ Public Class FrmSet
             If ClsPub.CheckServerIp(Me.TxtIP.Text, 502) Then
                 str = "dtuset=allparameter" & "=" & TxtContent.Text
                 Msg = MyClient.SendDataShort(str)
+                If Msg = "" Then
+                    MsgBox("连接失败，请重试！", MsgBoxStyle.Critical + MsgBoxStyle.OkOnly, "失败")
+                    Exit Sub
+                End If
                 MsgBox("下发成功！")
                 Msg = MyClient.SendDataShort("dtuset=restart")
                 Thread.Sleep(1000)
@@ -70,6 +74,10 @@ Public Class FrmSet
             If CheckServerIp(Me.TxtIP.Text, 502) Then
                 str = "dtuset=allregister" & "=" & TxtContent.Text
                 Msg = MyClient.SendDataShort(str)
+                If Msg = "" Then
+                    MsgBox("连接失败，请重试！", MsgBoxStyle.Critical + MsgBoxStyle.OkOnly, "失败")
+                    Exit Sub
+                End If
                 MsgBox("下发成功！")
             Else
                 MsgBox("连接失败，请重试！", MsgBoxStyle.Critical + MsgBoxStyle.OkOnly, "失败")

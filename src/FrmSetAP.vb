@@ -14,7 +14,10 @@ Public Class FrmSetAP
             Exit Sub
         End If
         If ClsPub.CheckServerIp(FrmSet.TxtIP.Text, 502) Then     'IP、端口自己定义
-            ClsPub.MyClient.SendDataShort("dtuset=setwifi=" & TxtAPName.Text & "," & TxtAPPwd.Text)
+            If ClsPub.MyClient.SendDataShort("dtuset=setwifi=" & TxtAPName.Text & "," & TxtAPPwd.Text) = "" Then
+                MsgBox("连接失败，请重试！", MsgBoxStyle.Critical + MsgBoxStyle.OkOnly, "失败")
+                Exit Sub
+            End If
             MsgBox("下发成功！")
         Else
             MsgBox("连接失败，请重试！", MsgBoxStyle.Critical + MsgBoxStyle.OkOnly, "失败")

@@ -187,12 +187,12 @@ Public Class ParameterTests
             Assert.Equal({If(bad = "", "请输入上报网址！", "上报网址格式不对！")}, Ui.Answered(Sub() Ip.BntHttp.PerformClick(), 1))
         Next
         Ui.Run(Sub()
-                   Ip.TxtUrl.Text = "http://h2.example.com/up"
+                   Ip.TxtUrl.Text = "https://h2.example.com/up"
                    Ip.CheckToken.Checked = False
                    Ip.TxtToken.Text = "lost"
                End Sub)
         Save(Function() Ip.BntHttp, 2)
-        Assert.Equal({"http://h2.example.com/up", "kept"}, {Device(0).Value("HttpUrl"), Device(0).Value("User")})
+        Assert.Equal({"https://h2.example.com/up", "kept"}, {Device(0).Value("HttpUrl"), Device(0).Value("User")})
     End Sub
 
     <Fact>
