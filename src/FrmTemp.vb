@@ -41,6 +41,7 @@ Public Class FrmTemp
     End Sub
 
     Private Sub PnlHead_DoubleClick(ByVal sender As Object, ByVal e As System.EventArgs) Handles PnlHead.DoubleClick
+        If Me.MaximizeBox = False Then Exit Sub '不可以最大化时 双击不切换
         If Not (Me.WindowState = FormWindowState.Maximized) Then '双击切换大小窗体
             Me.WindowState = FormWindowState.Maximized
         Else
