@@ -6,7 +6,7 @@ Public Class FrmPwd
     End Sub
 
     Private Sub BntConfirm_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles BntConfirm.Click
-        If TxtPwd.Text = "59969863" Then   '密码
+        If TxtPwd.Text = My.Settings.AdvancedPassword Then   '密码
             MsgBox("已进入高级设置模式！", MsgBoxStyle.Information + MsgBoxStyle.OkOnly, "提示")
             ClsPub.SetMode = 1
             FrmMain.TSAPSET.Visible = True

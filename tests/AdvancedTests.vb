@@ -37,6 +37,13 @@ Public Class AdvancedTests
         Assert.Equal({0S, False}, Ui.Run(Function() New Object() {ClsPub.SetMode, Main.TSAPSET.Visible}))
         Assert.Equal("已进入高级设置模式！", EnterPassword("59969863"))
         Assert.Equal({1S, True}, Ui.Run(Function() New Object() {ClsPub.SetMode, Main.TSAPSET.Visible}))
+        ' The password is the setting AdvancedPassword.
+        WIFI_BC.My.MySettings.Default("AdvancedPassword") = "24681357"
+        Try
+            Assert.Equal({"密码错误，您无权限进入！", "已进入高级设置模式！"}, {EnterPassword("59969863"), EnterPassword("24681357")})
+        Finally
+            WIFI_BC.My.MySettings.Default("AdvancedPassword") = "59969863"
+        End Try
     End Sub
 
     <Fact>

@@ -48,6 +48,15 @@ Namespace My
                 Return CType(Me("BroadcastIP"),String)
             End Get
         End Property
+        
+        <Global.System.Configuration.ApplicationScopedSettingAttribute(),  _
+         Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
+         Global.System.Configuration.DefaultSettingValueAttribute("59969863")>  _
+        Public ReadOnly Property AdvancedPassword() As String
+            Get
+                Return CType(Me("AdvancedPassword"),String)
+            End Get
+        End Property
     End Class
 End Namespace
 
