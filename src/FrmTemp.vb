@@ -26,7 +26,7 @@ Public Class FrmTemp
     Public Shared Function SendMessage(ByVal hWnd As IntPtr, ByVal wMsg As Integer, ByVal wParam As Integer, ByVal lParam As Integer) As IntPtr
     End Function
 
-    Private Sub Form1_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
+    Private Sub FrmTemp_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         ' This is read only at Load, so MyColor must be set before the form loads.
         PnlHead.BackColor = ColorHx16toRGB(MyColor) '背景颜色值
         ' The title is copied once; later changes to Text do not reach the label.
@@ -54,15 +54,14 @@ Public Class FrmTemp
     End Sub
 
     Public Sub moveForm(ByVal eveType As Integer, ByVal formObj As Form)
-        ' 1048576 (&H100000) is the value of MouseButtons.Left, so only a left-button drag moves
-        ' the window.
-        If eveType = 1048576 Then
+        ' Only a left-button drag moves the window.
+        If eveType = MouseButtons.Left Then
             ' The panel holds the mouse capture after the press; it must be released first or the
             ' system move will not start.
             ReleaseCapture()
-            ' &HF012 is SC_MOVE plus HTCAPTION, so Windows runs its own move loop as if the
-            ' caption were dragged.
-            SendMessage(formObj.Handle, WM_SYSCOMMAND, &HF012, 0)
+            ' SC_MOVE plus HTCAPTION makes Windows run its own move loop as if the caption were
+            ' dragged.
+            SendMessage(formObj.Handle, WM_SYSCOMMAND, SC_MOVE + HTCAPTION, 0)
         End If
     End Sub
 
@@ -140,14 +139,10 @@ Public Class FrmTemp
     '输出：图片列表 index：图片下标 利用这个下标可以获取到需要的图片
     Public Function getImage(ByVal imaPath As String, ByVal type As String, ByVal i As Integer) As Image
         Try
-            Dim objs() As Image
             ' A missing key, a value that is not an Image() or an index out of range all end in
             ' the Catch and return Nothing.
-            Dim temp As Object = imageMap.Item(imaPath & "_" & type)
-            objs = temp
-
-            Dim img As Image = objs(i)
-            Return img
+            Dim objs() As Image = imageMap.Item(imaPath & "_" & type)
+            Return objs(i)
         Catch ex As Exception
             Return Nothing
         End Try
