@@ -127,7 +127,6 @@ Public Class ClsConSer
                 Else
                     If count < 0 Then Throw New IO.InvalidDataException()
                     Dim bigrec As New IO.MemoryStream()
-                    Dim j As Long = 0
                     For i As Integer = 0 To count - 1
                         Rcount = 0
                         Do
@@ -145,7 +144,6 @@ Public Class ClsConSer
             End With
         Catch ex As SocketException
             _SocState = False
-            Dim err As String = ex.SocketErrorCode.ToString
             Return Nothing
         Catch ex As Exception
             _SocState = False
@@ -182,7 +180,6 @@ Public Class ClsConSer
             End With
         Catch ex As SocketException
             _SocState = False
-            Dim err As String = ex.SocketErrorCode.ToString
             Return Nothing
         Catch ex As Exception
             _SocState = False
@@ -244,8 +241,7 @@ Public Class ClsConSer
     End Function
     Public Function DownLoadFileH(ByVal path As String, ByVal txtSend As String) As Boolean
         Try
-            Dim re As String = SendDataShort(txtSend)
-            If InStr(re, "done") > 0 Then
+            If InStr(SendDataShort(txtSend), "done") > 0 Then
                 With _ClientSocket
                     .ReceiveBufferSize = 8192
                     Dim headBuf(3) As Byte
