@@ -340,7 +340,7 @@ Public Class FrmIP
         End If
 
         If Not ParaStr = "" Then
-            ParaStr = ClsPub.WriteInfo(ParaStr, "IsHttp", Int(CBMode.SelectedIndex))
+            ParaStr = ClsPub.WriteInfo(ParaStr, "IsHttp", CBMode.SelectedIndex)
             ParaStr = ClsPub.WriteInfo(ParaStr, "IsModTcp", Int(CheckIsMod.Checked))
         End If
 
@@ -367,7 +367,6 @@ Public Class FrmIP
             MsgBox("请输入上报网址！", MsgBoxStyle.Critical, "错误")
             Exit Sub
         End If
-        Dim newurl As String = Replace(TxtUrl.Text, "http://", "")
         ' The address is accepted if it matches any one of the IP, domain or URL patterns.
         If CheckIP(TxtUrl.Text, realip) = False And CheckIP(TxtUrl.Text, realdomain) = False And CheckIP(TxtUrl.Text, realurl) = False Then
             MsgBox("上报网址格式不对！", MsgBoxStyle.Critical, "错误")

@@ -52,7 +52,7 @@ Public Class FrmMain
     End Sub
 
 
-    Sub TSChargeSearch_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles TSNetSearch.Click
+    Sub TSNetSearch_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles TSNetSearch.Click
         Dim str As String = "standwifi"
         Me.SendBroadProcess(str, TSCBIP.Text)
     End Sub
@@ -308,7 +308,6 @@ Public Class FrmMain
             copydata = copydata & LV.Columns(j - 1).Text & vbTab
         Next
         copydata = copydata & vbNewLine
-        Dim arr(LV.Items.Count - 1, LV.Columns.Count - 1) As Object
         For j = 0 To LV.Items.Count - 1
             For k = 0 To LV.Columns.Count - 1
                 copydata = copydata & LV.Items.Item(j).SubItems.Item(k).Text.Trim & vbTab
@@ -377,7 +376,7 @@ Public Class FrmMain
         Client.Close()
         ' Searching again refreshes the list so the new mode shows; this includes the five-second
         ' wait.
-        TSChargeSearch_Click(sender, e)
+        TSNetSearch_Click(sender, e)
     End Sub
 
     Private Sub SetSuper_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles SetSuper.Click
