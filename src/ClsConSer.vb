@@ -128,12 +128,7 @@ Public Class ClsConSer
                     If count < 0 Then Throw New IO.InvalidDataException()
                     Dim bigrec As New IO.MemoryStream()
                     For i As Integer = 0 To count - 1
-                        Rcount = 0
-                        Do
-                            Dim n As Integer = .Receive(recbag, Rcount, BagSize - Rcount, SocketFlags.None)
-                            If n <= 0 Then Throw New IO.InvalidDataException()
-                            Rcount += n
-                        Loop While Rcount < BagSize
+                        ReceiveWhole(recbag)
                         bigrec.Write(recbag, 0, BagSize)
                     Next
                     Rcount = .Receive(recbag, recbag.Length, SocketFlags.None)
@@ -186,6 +181,15 @@ Public Class ClsConSer
             Return Nothing
         End Try
     End Function
+    ''' <summary>Receives until the buffer is full; a closed connection throws.</summary>
+    Private Sub ReceiveWhole(ByVal buf() As Byte)
+        Dim got As Integer = 0
+        Do
+            Dim n As Integer = _ClientSocket.Receive(buf, got, buf.Length - got, SocketFlags.None)
+            If n <= 0 Then Throw New IO.InvalidDataException()
+            got += n
+        Loop While got < buf.Length
+    End Sub
     Public ReadOnly Property FileRecPrecent() As Integer
         Get
             Return recprecent
@@ -211,12 +215,7 @@ Public Class ClsConSer
                         If count < 0 Then Throw New IO.InvalidDataException()
                         Dim bigrec As New IO.MemoryStream()
                         For i As Integer = 0 To count - 1
-                            Rcount = 0
-                            Do
-                                Dim n As Integer = .Receive(recbag, Rcount, BagSize - Rcount, SocketFlags.None)
-                                If n <= 0 Then Throw New IO.InvalidDataException()
-                                Rcount += n
-                            Loop While Rcount < BagSize
+                            ReceiveWhole(recbag)
                             bigrec.Write(recbag, 0, BagSize)
                             recprecent = CShort(Int(i / count * 100))
                         Next
